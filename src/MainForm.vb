@@ -67,12 +67,15 @@ Public Class MainForm
 
         If running = 0 Then
             installDecide()
+            createHTMLFile()
             startSErver()
             running = 1
             MessageBox.Show("Server is running")
             runningBrowserDisplay()
         Else
             running = 0
+            node.Kill()
+            node.WaitForExit()
             MessageBox.Show("Server has stopped")
             notRunningBrowserDisplay()
         End If
@@ -262,14 +265,18 @@ margin-left:48.5%;
         Dim categoryList As XmlNodeList = xmlDoc.DocumentElement.SelectNodes("category")
         ' loop through the node list '
         ' display the contents of each node '
+        Dim itemDoc As New XmlDocument()
+        itemDoc.LoadXml(items)
         For Each category As XmlNode In categoryList
-
-
+            menuList &= "<h2>" & category.SelectSingleNode("value").InnerText & "</h2>"
+            For Each item As XmlNode In itemDoc.DocumentElement.SelectNodes("item")
+                If item.SelectSingleNode("category").InnerText = category.SelectSingleNode("value").InnerText Then
+                    menuList &= "<p>" & item.SelectSingleNode("name").InnerText & " Cost: " & item.SelectSingleNode("cost").InnerText & "</p>"
+                End If
+            Next
         Next
-
-
-
-
+        ' server.js, which StartServer.bat starts, serves this file from the same folder.
+        File.WriteAllText("menu.html", "<!DOCTYPE html><html><body>" & menuList & "</body></html>")
 
     End Sub
 
@@ -492,6 +499,7 @@ margin-left:48.5%;
 
                 Dim newTab As New TabPage
                 newTab.Text = newCat
+                newTab.Name = newCat
                 CategoriesTab.TabPages.Add(newTab)
 
             Else

@@ -1,0 +1,3 @@
+#!/bin/sh
+:; exec node server.js
+node server.js

@@ -8,6 +8,12 @@ Public Class MenuTests
         Return Main.Controls.Find(id, True).OfType(Of Panel)().FirstOrDefault()
     End Function
 
+    ''' <summary>Chooses a new photo file through Select Photo and waits until the form shows it.</summary>
+    Private Shared Sub ChoosePhoto(selectPhoto As Button, shown As PictureBox, name As String, colour As Color)
+        Answer(Sub() selectPhoto.PerformClick(), {"Open:" & Photo(name, colour)})
+        WaitFor(Function() shown.Image IsNot Nothing AndAlso shown.Image.Width = 40)
+    End Sub
+
     ''' <summary>Opens the tab that holds the tile and presses the tile's button.</summary>
     Private Shared Sub Press(id As String, button As String)
         Main.CategoriesTab.SelectedTab = CType(Tile(id).Parent, TabPage)
@@ -72,8 +78,7 @@ Public Class MenuTests
             Sub()
                 Main.addItem.PerformClick()
                 Dim dialog = Canteen_System.My.Forms.addItemvb
-                Answer(Sub() dialog.SelectPicture.PerformClick(), {"Open:" & Photo("soup.png", Color.Red)})
-                WaitFor(Function() dialog.itemimage.Image IsNot Nothing)
+                ChoosePhoto(dialog.SelectPicture, dialog.itemimage, "soup.png", Color.Red)
                 dialog.itemName.Text = "Soup"
                 dialog.itemCost.Text = "12.5"
                 dialog.categorylist.SelectedItem = "Drinks"
@@ -102,8 +107,7 @@ Public Class MenuTests
                 editor.itemName.Text = "Green Tea"
                 editor.itemCost.Text = "7"
                 editor.categorylist.SelectedItem = "Meals"
-                Answer(Sub() editor.SelectPicture.PerformClick(), {"Open:" & Photo("green.png", Color.Green)})
-                WaitFor(Function() editor.itemimage.ImageLocation IsNot Nothing AndAlso editor.itemimage.Image.Width = 40)
+                ChoosePhoto(editor.SelectPicture, editor.itemimage, "green.png", Color.Green)
                 Assert.Contains("Item Edited Successfully", Answer(Sub() editor.confirm.PerformClick(), {"OK"}))
                 Assert.Contains("<name>Green Tea</name><cost>7</cost><category>Meals</category>", Main.items)
                 Assert.Equal("Green Tea", Tile("I1").Controls("clabelname").Text)
@@ -131,8 +135,7 @@ Public Class MenuTests
                 Answer(Sub() Main.addCat.PerformClick(), {"OK:Drinks"})
                 Main.addItem.PerformClick()
                 Dim dialog = Canteen_System.My.Forms.addItemvb
-                Answer(Sub() dialog.SelectPicture.PerformClick(), {"Open:" & Photo("juice.png", Color.Orange)})
-                WaitFor(Function() dialog.itemimage.Image IsNot Nothing)
+                ChoosePhoto(dialog.SelectPicture, dialog.itemimage, "juice.png", Color.Orange)
                 dialog.itemName.Text = "Juice"
                 dialog.itemCost.Text = "3"
                 Answer(Sub() dialog.confirm.PerformClick(), {"OK"})

@@ -82,7 +82,7 @@ Public Class ItemEditor
             Dim parent As XmlNode = doc.DocumentElement.GetElementsByTagName(target)(0).ParentNode
             parent.SelectSingleNode("name").InnerText = itemName.Text
             parent.SelectSingleNode("cost").InnerText = itemCost.Text
-            parent.SelectSingleNode("category").InnerText = categorylist.SelectedItem
+            If categorylist.SelectedItem IsNot Nothing Then parent.SelectSingleNode("category").InnerText = categorylist.SelectedItem
             ' Always saved as JPEG, even when a PNG was picked.
             Dim imgFmt = System.Drawing.Imaging.ImageFormat.Jpeg
             parent.SelectSingleNode("image").InnerText = ConvertFileToBase64(itemimage.Image, imgFmt)

@@ -244,9 +244,10 @@ margin-left:48.5%;
             Next
         Catch
 
+            ' The file could not be read as categories, so it is deleted, errorFileHandlerCategories
+            ' replaces categories with the default and the load is run again on that.
+            File.Delete("Database/Categories.dta")
             errorFileHandlerCategories()
-            ' errorFileHandlerCategories has replaced categories with the default when the file
-            ' was not valid XML, so the load is run again on that.
             loadCategories()
 
 

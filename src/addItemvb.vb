@@ -182,7 +182,7 @@ Public Class addItemvb
         panelz = CType(snkbtn.Parent, Panel)
         ' The panel name is the item id, which tells the editor which item to open.
         MainForm.targetEdit = panelz.Name
-        Me.Enabled = False
+        MainForm.Enabled = False
         ItemEditor.Visible = True
     End Sub
 

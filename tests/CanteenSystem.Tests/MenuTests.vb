@@ -33,10 +33,11 @@ Public Class MenuTests
     End Sub
 
     <Fact>
-    Sub StartWritesTheDefaultsOverAFileThatIsNotXmlOrMissing()
+    Sub StartWritesTheDefaultsOverAFileThatIsNotXmlOrNotCategoriesOrMissing()
         Dim folder = Run("not xml", Nothing, Sub() Assert.Equal({"Meals"}, Tabs()))
         Assert.Contains("<value>Meals</value>", File.ReadAllText(Path.Combine(folder, "Database", "Categories.dta")))
         Assert.Contains("<Items></Items>", File.ReadAllText(Path.Combine(folder, "Database", "Items.dta")))
+        Run("<?xml version=""1.0""?><categories><category><id>c1</id><c1>id</c1></category></categories>", NoItems, Sub() Assert.Equal({"Meals"}, Tabs()))
     End Sub
 
     <Fact>

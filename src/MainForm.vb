@@ -12,7 +12,7 @@ Public Class MainForm
     Private node As Process
     Dim browser As New CefSharp.WinForms.ChromiumWebBrowser()
     Public targetEdit As String = ""
-    Private Sub startSErver()
+    Private Sub startServer()
 
         node = Process.Start("StartServer.bat")
 
@@ -68,7 +68,7 @@ Public Class MainForm
         If running = 0 Then
             installDecide()
             createHTMLFile()
-            startSErver()
+            startServer()
             running = 1
             MessageBox.Show("Server is running")
             runningBrowserDisplay()
@@ -584,6 +584,6 @@ margin-left:48.5%;
     End Sub
 
     Private Sub Button1_Click_1(sender As Object, e As EventArgs)
-        startSErver()
+        startServer()
     End Sub
 End Class

@@ -29,8 +29,8 @@ Public Class ItemEditor
         ' The stream is left open because Image.FromStream needs it for as long as the image is
         ' used.
         Dim memstream As New MemoryStream(BA)
-        Dim reim As Image = Image.FromStream(memstream)
-        Return reim
+        Dim image As Image = Image.FromStream(memstream)
+        Return image
     End Function
     Private Sub EditItem_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         loadList()
@@ -48,11 +48,11 @@ Public Class ItemEditor
         categorylist.SelectedItem = parent.SelectSingleNode("category").InnerText
     End Sub
     Function ConvertFileToBase64(realImage As Image, format As Imaging.ImageFormat) As String
-        Using PS As New MemoryStream()
-            realImage.Save(PS, format)
-            Dim RB As Byte() = PS.ToArray()
-            Dim RS As String = Convert.ToBase64String(RB)
-            Return RS
+        Using ms As New MemoryStream()
+            realImage.Save(ms, format)
+            Dim imageBytes As Byte() = ms.ToArray()
+            Dim base64String As String = Convert.ToBase64String(imageBytes)
+            Return base64String
         End Using
     End Function
     Private Sub editBackend()

@@ -363,9 +363,9 @@ margin-left:48.5%;
     End Sub
 
     Private Sub editItem(ByVal sender As Object, ByVal e As EventArgs)
-        Dim targetPanel As Button = sender
+        Dim targetButton As Button = sender
         Dim parentPanel As New Panel
-        parentPanel = targetPanel.Parent
+        parentPanel = targetButton.Parent
         ' The editor uses this panel name, which is the item's id, to know which item to change.
         targetEdit = parentPanel.Name
         ' The main form stays disabled while the editor is shown.
@@ -381,9 +381,9 @@ margin-left:48.5%;
 
         Dim result As MsgBoxResult = MsgBox("Are you sure you want to delete this item?", MsgBoxStyle.OkCancel)
         If result = MsgBoxResult.Ok Then
-            Dim targetPanel As Button = sender
+            Dim targetButton As Button = sender
             Dim parentPanel As New Panel
-            parentPanel = targetPanel.Parent
+            parentPanel = targetButton.Parent
 
             Dim xmlDoc As New XmlDocument()
             xmlDoc.LoadXml(items)
@@ -392,13 +392,13 @@ margin-left:48.5%;
             ' node.
             Dim selectedNode As XmlNode = xmlDoc.DocumentElement.GetElementsByTagName(parentPanel.Name)(0).ParentNode
 
-            Dim se = selectedNode.SelectSingleNode("category").InnerText
+            Dim category = selectedNode.SelectSingleNode("category").InnerText
 
             ' The panel is removed before relocate so the gap it leaves is closed. The category is
             ' read before the node is removed from the XML.
             parentPanel.Parent.Controls.Remove(parentPanel)
 
-            relocate(Me.Controls.Find(se, True).OfType(Of TabPage)().FirstOrDefault())
+            relocate(Me.Controls.Find(category, True).OfType(Of TabPage)().FirstOrDefault())
 
             selectedNode.ParentNode.RemoveChild(selectedNode)
 
@@ -468,25 +468,25 @@ margin-left:48.5%;
                 Dim xmlDoc As New XmlDocument()
                 xmlDoc.LoadXml(categories)
                 Dim lastNode As XmlNode = xmlDoc.DocumentElement.LastChild
-                Dim e As Integer = Nothing
+                Dim lastNumber As Integer = Nothing
                 Try
                     ' The new id is one more than the number in the last category's id, e.g. "c7"
-                    ' gives 7 and the new one is "c8". If that id is absent or not numeric, e is 0
-                    ' and the new id is "c1".
-                    e = CInt(lastNode.SelectSingleNode("id").InnerText.Replace("c", ""))
+                    ' gives 7 and the new one is "c8". If that id is absent or not numeric,
+                    ' lastNumber is 0 and the new id is "c1".
+                    lastNumber = CInt(lastNode.SelectSingleNode("id").InnerText.Replace("c", ""))
 
                 Catch
-                    e = 0
+                    lastNumber = 0
                 End Try
 
                 Dim newcatNode As XmlElement = xmlDoc.CreateElement("category")
                 Dim newIdNode As XmlElement = xmlDoc.CreateElement("id")
                 ' Each category stores its id twice, as <id>cN</id> and as an element named cN,
                 ' matching the layout in the default file, so the record can be found by tag name.
-                Dim newIdNode2 As XmlElement = xmlDoc.CreateElement("c" & (e + 1).ToString())
+                Dim newIdNode2 As XmlElement = xmlDoc.CreateElement("c" & (lastNumber + 1).ToString())
                 Dim newValNode As XmlElement = xmlDoc.CreateElement("value")
 
-                newIdNode.InnerText = ("c" & (e + 1).ToString())
+                newIdNode.InnerText = ("c" & (lastNumber + 1).ToString())
                 newIdNode2.InnerText = "id"
                 newValNode.InnerText = newCat
 

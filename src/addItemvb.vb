@@ -177,11 +177,11 @@ Public Class addItemvb
         relocate(MainForm.CategoriesTab.TabPages(categorylist.SelectedIndex))
     End Sub
     Private Sub editItem(sender As Object, e As EventArgs)
-        Dim snkbtn As Button = CType(sender, Button)
-        Dim panelz As New Panel
-        panelz = CType(snkbtn.Parent, Panel)
+        Dim senderButton As Button = CType(sender, Button)
+        Dim itemPanel As New Panel
+        itemPanel = CType(senderButton.Parent, Panel)
         ' The panel name is the item id, which tells the editor which item to open.
-        MainForm.targetEdit = panelz.Name
+        MainForm.targetEdit = itemPanel.Name
         MainForm.Enabled = False
         ItemEditor.Visible = True
     End Sub
@@ -189,16 +189,16 @@ Public Class addItemvb
     Private Sub deleteItem(sender As Object, e As EventArgs)
         Dim result = MsgBox("Are you sure you want to delete this item?", MsgBoxStyle.OkCancel)
         If result = MsgBoxResult.Ok Then
-            Dim snkbtn As Button = CType(sender, Button)
-            Dim panelz As New Panel
-            panelz = CType(snkbtn.Parent, Panel)
+            Dim senderButton As Button = CType(sender, Button)
+            Dim itemPanel As New Panel
+            itemPanel = CType(senderButton.Parent, Panel)
 
             Dim tempxml As New XmlDocument
             tempxml.LoadXml(MainForm.items)
-            Dim itemnode As XmlNode = tempxml.DocumentElement.GetElementsByTagName(panelz.Name)(0).ParentNode
+            Dim itemnode As XmlNode = tempxml.DocumentElement.GetElementsByTagName(itemPanel.Name)(0).ParentNode
             Dim tabname As String = itemnode.SelectSingleNode("category").InnerText
             ' Removed before relocate so the remaining panels close the gap.
-            panelz.Parent.Controls.Remove(panelz)
+            itemPanel.Parent.Controls.Remove(itemPanel)
             ' The tab page is looked up by a name equal to the item's category text.
             relocate(MainForm.Controls.Find(tabname, True).OfType(Of TabPage)().FirstOrDefault)
             itemnode.ParentNode.RemoveChild(itemnode)

@@ -19,8 +19,7 @@ Public Class ItemEditor
     Private Sub openimage()
         Dim fdlg As OpenFileDialog = New OpenFileDialog
         fdlg.Filter = "Image Files|*.jpg;*.png"
-        Dim result As DialogResult = New DialogResult
-        result = fdlg.ShowDialog
+        Dim result As DialogResult = fdlg.ShowDialog
         If result = DialogResult.OK Then
             itemimage.ImageLocation = fdlg.FileName
         End If

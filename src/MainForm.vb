@@ -364,8 +364,7 @@ margin-left:48.5%;
 
     Private Sub editItem(ByVal sender As Object, ByVal e As EventArgs)
         Dim targetButton As Button = sender
-        Dim parentPanel As New Panel
-        parentPanel = targetButton.Parent
+        Dim parentPanel As Panel = targetButton.Parent
         ' The editor uses this panel name, which is the item's id, to know which item to change.
         targetEdit = parentPanel.Name
         ' The main form stays disabled while the editor is shown.
@@ -382,8 +381,7 @@ margin-left:48.5%;
         Dim result As MsgBoxResult = MsgBox("Are you sure you want to delete this item?", MsgBoxStyle.OkCancel)
         If result = MsgBoxResult.Ok Then
             Dim targetButton As Button = sender
-            Dim parentPanel As New Panel
-            parentPanel = targetButton.Parent
+            Dim parentPanel As Panel = targetButton.Parent
 
             Dim xmlDoc As New XmlDocument()
             xmlDoc.LoadXml(items)

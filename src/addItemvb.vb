@@ -37,7 +37,6 @@ Public Class addItemvb
         fd = New OpenFileDialog()
         fd.Filter = "Image Files|*.jpg;*.png"
         Dim result As DialogResult
-        result = New DialogResult
         result = fd.ShowDialog()
         If (result = System.Windows.Forms.DialogResult.OK) Then
             itemimage.ImageLocation = fd.FileName
@@ -178,8 +177,7 @@ Public Class addItemvb
     End Sub
     Private Sub editItem(sender As Object, e As EventArgs)
         Dim senderButton As Button = CType(sender, Button)
-        Dim itemPanel As New Panel
-        itemPanel = CType(senderButton.Parent, Panel)
+        Dim itemPanel As Panel = CType(senderButton.Parent, Panel)
         ' The panel name is the item id, which tells the editor which item to open.
         MainForm.targetEdit = itemPanel.Name
         MainForm.Enabled = False
@@ -190,8 +188,7 @@ Public Class addItemvb
         Dim result = MsgBox("Are you sure you want to delete this item?", MsgBoxStyle.OkCancel)
         If result = MsgBoxResult.Ok Then
             Dim senderButton As Button = CType(sender, Button)
-            Dim itemPanel As New Panel
-            itemPanel = CType(senderButton.Parent, Panel)
+            Dim itemPanel As Panel = CType(senderButton.Parent, Panel)
 
             Dim tempxml As New XmlDocument
             tempxml.LoadXml(MainForm.items)
